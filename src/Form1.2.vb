@@ -44,6 +44,8 @@ Partial Public Class Form1
     Dim ChaterGetDataCounter As Integer = 0
     Dim FileAddress As String = String.Empty
     Dim InitNicStats As Boolean = False
+    Dim NicLastBytes As Long = 0
+    Dim NicLastTime As Date
     Dim FlagSet As Boolean = False
     Dim ISBackageColor1 As Color = Color.FromArgb(9, 28, 53)
     Dim IsBackageColor2 As Color = Color.FromArgb(19, 64, 116)

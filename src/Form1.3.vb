@@ -301,6 +301,7 @@ Partial Public Class Form1
         AllItemVisible(True)
         AllItemClear()
         LoadAboutDetail()
+        LanguageState()
 
         Noti_YourIP.Text = lbl_Title.Text
         Noti_YourIP.Visible = True
@@ -415,7 +416,7 @@ Partial Public Class Form1
 
 
         ' A new lookup thread starts on every tick, whether or not the previous one has finished.
-        YourIpThread.ThreadIPTimeCheck = New Thread(AddressOf SolvanixMAGetIP)
+        YourIpThread.ThreadIPTimeCheck = New Thread(AddressOf ObteLinGetIP)
         YourIpThread.ThreadIPTimeCheck.Priority = ThreadPriority.Highest
         YourIpThread.ThreadIPTimeCheck.IsBackground = True
 

@@ -206,6 +206,48 @@ Partial Public Class Form1
         Process.Start("https://www.google.com/maps?q=loc:" & lbl_Location.Text)
     End Sub
 
+    Private Sub BtnSettings_Click(sender As Object, e As EventArgs) Handles BtnSettings.Click
+        ' The settings panel lies over the address area, and a second click hides it again.
+        Panel_Settings.Visible = Not Panel_Settings.Visible
+        Panel_Settings.BringToFront()
+    End Sub
+
+    Private Sub nBtnSettings_Ok_Click(sender As Object, e As EventArgs) Handles nBtnSettings_Ok.Click
+        ' Only Farsi switches the texts now. English ones come back at the next start.
+        My.Settings.Lang = If(cbSettings_LanguageList.SelectedIndex = 1, "Fa", "En")
+        My.Settings.Save()
+        If My.Settings.Lang = "Fa" Then SetLanguage()
+        Panel_Settings.Visible = False
+    End Sub
+
+    Private Sub nBtnSettings_Cancel_Click(sender As Object, e As EventArgs) Handles nBtnSettings_Cancel.Click
+        cbSettings_LanguageList.SelectedIndex = If(My.Settings.Lang = "Fa", 1, 0)
+        Panel_Settings.Visible = False
+    End Sub
+
+    Private Sub BtnReload_Click(sender As Object, e As EventArgs) Handles BtnReload.Click
+        ' The refresh timer's next ticks ping and look the details up again.
+        AllItemClear()
+        LoadStatus = False
+    End Sub
+
+    Private Sub BtnMore_Click(sender As Object, e As EventArgs) Handles BtnMore.Click
+        Process.Start(CStr(BtnMore.Tag))
+    End Sub
+
+    Private Sub lblGMail_Click(sender As Object, e As EventArgs) Handles lblGMail.Click, pbGMail.Click
+        Process.Start("mailto:" & lblGMail.Text)
+    End Sub
+
+    Private Sub lblInstagram_Click(sender As Object, e As EventArgs) Handles lblInstagram.Click, pbInstagram.Click
+        Process.Start("https://www.instagram.com/" & lblInstagram.Text)
+    End Sub
+
+    Private Sub pbWallet_Click(sender As Object, e As EventArgs) Handles pbTether_TRX.Click, pbUSDC_TRX.Click
+        ' Each wallet picture holds its address in its Tag.
+        Clipboard.SetText(CStr(CType(sender, PictureBox).Tag))
+    End Sub
+
 #End Region
 
 #Region "Function Control"
@@ -544,7 +586,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub NetPing()
         Try
-            If My.Computer.Network.Ping("google.com", 1000 * 3) Then
+            If My.Computer.Network.Ping(My.Settings.PingHost, 1000 * 3) Then
                 IsPinged = True
                 LastTrueIP = lbl_PrivateIP.Text
 
@@ -567,9 +609,9 @@ Partial Public Class Form1
                 ' Status_GetInfo picks the lookup service. When false, the first service is used,
                 ' and DownloadInformation sets it to false after a failed request.
                 If Not Status_GetInfo Then
-                    URLIPInfoPath = "https://www.ip-lookup.example/"
+                    URLIPInfoPath = My.Settings.IPInfoPageURL
                 Else
-                    URLIPInfoPath = "https://ipwho.is"
+                    URLIPInfoPath = My.Settings.IPInfoURL
 
                 End If
 
@@ -650,7 +692,7 @@ Partial Public Class Form1
             Try
                 If bIP Then
                     Try
-                        IpD = webClient.DownloadString("https://get-ipv6.com")
+                        IpD = webClient.DownloadString(My.Settings.IPv6URL)
                         webClient.Dispose()
                         Dim ipv6 As Ipdata = JsonConvert.DeserializeObject(Of Ipdata)(IpD)
                         PIP = ipv6.IP

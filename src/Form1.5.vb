@@ -588,6 +588,70 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' Bytes per second through ActiveAdapter since the previous call: received when DownUp is True,
+    ''' sent otherwise. The first call after InitNicStats is cleared only takes the baseline and
+    ''' returns -1. Each sample counts in ChaterGetDataCounter, and HighSpeed keeps the highest.
+    ''' </summary>
+    Private Function BandWidthPerSec(ByVal DownUp As Boolean) As Double
+        Dim Stats As Net.NetworkInformation.IPv4InterfaceStatistics = ActiveAdapter.GetIPv4Statistics()
+        Dim NicBytes As Long = If(DownUp, Stats.BytesReceived, Stats.BytesSent)
+        Dim NicTime As Date = Date.Now
+        Dim Speed As Double = -1
+        If Not InitNicStats Then
+            InitNicStats = True
+            HighSpeed = 0
+            ChaterGetDataCounter = 0
+        Else
+            Speed = (NicBytes - NicLastBytes) / Math.Max((NicTime - NicLastTime).TotalSeconds, 0.001)
+            If Speed > HighSpeed Then HighSpeed = CLng(Speed)
+            ChaterGetDataCounter += 1
+        End If
+        NicLastBytes = NicBytes
+        NicLastTime = NicTime
+        Return Speed
+    End Function
+
+    ''' <summary>
+    ''' Shows the progress until the first sample, then the speed on the label and the gauge, and one
+    ''' chart point for each new sample.
+    ''' </summary>
+    Private Sub ChangeTexts(ByVal percent As Integer, ByVal speed As Double, ByVal DownUp As Boolean)
+        ' A cancelled test keeps the cleared display.
+        If bw_DownloadTestSpeed.CancellationPending Then Exit Sub
+        If speed < 0 Then
+            lbl_DownloadTest.Text = percent & "%"
+            Exit Sub
+        End If
+        lbl_DownloadTest.Text = FormatBytes(CLng(speed)) & "/s"
+        ' The gauge counts in MB/s once the highest speed reaches 1 MB/s, else in KB/s.
+        Dim Unit As Double = If(HighSpeed >= 1024 * 1024, 1024 * 1024, 1024)
+        AG_SpeedMeter.MaxValue = CSng(Math.Max(1, Math.Ceiling(HighSpeed / Unit)))
+        AG_SpeedMeter.ScaleLinesMajorStepValue = CSng(Math.Max(1, Math.Ceiling(AG_SpeedMeter.MaxValue / 5)))
+        AG_SpeedMeter.Value = CSng(speed / Unit)
+        If ChaterGetDataCounter > yChart.Count Then
+            xChartPoint += 1
+            xChart.Add(xChartPoint.ToString())
+            yChart.Add((speed / Unit).ToString(Globalization.CultureInfo.InvariantCulture))
+            nextseries = Not DownUp
+            ChartSpeedTest(xChart, yChart)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' (True, -1) ends a test that failed or was cancelled; (False, 1) a finished download, whose
+    ''' last speed stays on the label.
+    ''' </summary>
+    Private Sub OperationComplete(ByVal cancelled As Boolean, ByVal DownUp As Integer)
+        If cancelled Then
+            lbl_PingTest.Text = "--"
+            lbl_DownloadTest.Text = "--"
+            AG_SpeedMeter.Value = 0
+        End If
+        BtnStartSpeedTest.Text = "Start Speed Test"
+        BtnStartSpeedTest.Enabled = True
+    End Sub
+
+    ''' <summary>
     ''' Returns the text after the last "/", which is empty for a URL ending in "/".
     ''' </summary>
     Private Function HTTPFileInfo(ByVal path As String) As String
@@ -610,7 +674,7 @@ Partial Public Class Form1
                     If pingReply.Status = Net.NetworkInformation.IPStatus.Success Then
                         PingResult = pingReply.RoundtripTime.ToString & " ms"
                     Else
-                        pingReply = ping.Send("www.google.com")
+                        pingReply = ping.Send(My.Settings.PingHost)
                         If pingReply.Status = Net.NetworkInformation.IPStatus.Success Then
                             PingResult = pingReply.RoundtripTime.ToString & " ms-c"
                         Else

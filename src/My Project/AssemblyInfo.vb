@@ -1,0 +1,30 @@
+Imports System.Reflection
+Imports System.Runtime.InteropServices
+
+' General Information about an assembly is controlled through the following
+' set of attributes. Change these attribute values to modify the information
+' associated with an assembly.
+
+' Review the values of the assembly attributes
+
+<Assembly: AssemblyTitle("Your IP")>
+<Assembly: AssemblyDescription("Shows the private and public IP address and runs an internet speed test.")>
+<Assembly: AssemblyCompany("EVDARIA")>
+<Assembly: AssemblyProduct("Your IP")>
+<Assembly: AssemblyCopyright("Copyright © EVDARIA 2026")>
+<Assembly: AssemblyTrademark("")>
+
+<Assembly: ComVisible(False)>
+
+'The following GUID is for the ID of the typelib if this project is exposed to COM
+<Assembly: Guid("3f6c2a7e-5b1d-4c8e-9a0f-7d2e4b6c8a10")>
+
+' Version information for an assembly consists of the following four values:
+'
+'      Major Version
+'      Minor Version
+'      Build Number
+'      Revision
+'
+<Assembly: AssemblyVersion("1.0.0.0")>
+<Assembly: AssemblyFileVersion("1.0.0.0")>
