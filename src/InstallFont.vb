@@ -13,7 +13,7 @@ Public Class InstallFont
     ''' </summary>
     Public Shared Function CopyFontTo(ByVal path As String) As List(Of String)
         Dim NewFontPath As New List(Of String)
-        Dim FontFolder As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fonts")
+        Dim FontFolder As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(InstallFont).Assembly.Location), "Fonts")
         If Not IO.Directory.Exists(FontFolder) Then Return NewFontPath
         IO.Directory.CreateDirectory(path)
         For Each FontFile As String In IO.Directory.GetFiles(FontFolder, "*.ttf")

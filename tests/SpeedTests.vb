@@ -28,7 +28,7 @@ Public Class SpeedTests
 
     <Fact>
     Public Sub ASpeedTestPingsDownloadsAndShowsTheSpeed()
-        YourIpWebTarget.Target.F100MBS1 = Server & "40MB.bin"
+        YourIpWebTarget.Target.F100MBS1 = Server & "300MB.bin"
         Run(Sub() Button.PerformClick())
         Assert.Matches("^\d+ ms$", Text("lbl_PingTest"))
         Assert.True(WaitFor(Function() Button.Text = "Start Speed Test", 120))

@@ -14,7 +14,7 @@ Public Class StartTests
             Assert.Equal(Program.GetCustomAttribute(Of AssemblyCompanyAttribute)().Company, Member(Form, "lbl_Developer").Text)
             Assert.Equal(Program.GetCustomAttribute(Of AssemblyCopyrightAttribute)().Copyright, Member(Form, "lbl_CopyRight").Text)
             Assert.True(Member(Form, "Noti_YourIP").Visible)
-            Assert.True(WaitFor(Function() Form.Opacity = 1, 10))
+            Assert.Equal(1.0, Form.Opacity)
         Finally
             Quiet(Form)
         End Try
@@ -53,7 +53,7 @@ Public Class StartTests
         Try
             Run(Sub() Member(Form, "BtnMinimize").PerformClick())
             Assert.False(Form.Visible)
-            Assert.Equal(FormWindowState.Minimized, Form.WindowState)
+            Assert.True(WaitFor(Function() Form.WindowState = FormWindowState.Minimized, 5))
             Member(Form, "Noti_YourIP_MouseDoubleClick", Nothing, DoubleClick)
             Assert.True(Form.Visible)
             Assert.Equal(FormWindowState.Normal, Form.WindowState)
@@ -68,7 +68,6 @@ Public Class StartTests
     <Fact>
     Public Sub CloseStopsTheRefreshHidesTheTrayAndFadesOutToClosed()
         Dim Form As Form1 = Ui.Start()
-        Assert.True(WaitFor(Function() Form.Opacity = 1, 10))
         Run(Sub() Member(Form, "BtnClose").PerformClick())
         Assert.False(Member(Form, "Time_IPInfoRefresh").Enabled)
         Assert.False(Member(Form, "Noti_YourIP").Visible)

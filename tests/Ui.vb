@@ -14,6 +14,10 @@ Public Module Ui
         Dim Ready As New Threading.ManualResetEvent(False)
         Dim Made As Control = Nothing
         Dim UiThread As New Threading.Thread(Sub()
+                                                 ' The runner is the started program here, so My.Application's details
+                                                 ' are set to the program's own, as when it starts itself.
+                                                 Dim Program As Object = GetType(Form1).Assembly.GetType("YourIP.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+                                                 GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Program, New ApplicationServices.AssemblyInfo(GetType(Form1).Assembly))
                                                  Made = New Control()
                                                  Made.CreateControl()
                                                  Ready.Set()
@@ -23,8 +27,19 @@ Public Module Ui
         UiThread.IsBackground = True
         UiThread.Start()
         Ready.WaitOne()
+        ' The message loop ends before the runner exits, rather than being aborted with it.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                            Made.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
+                                                            UiThread.Join(5000)
+                                                        End Sub
+        ' The program reads its endpoints from its config, which stubs/host points at the stand-in
+        ' server; the runner's process reads the runner's config, so the values are copied in.
+        For Each Setting In XDocument.Load(New Uri(GetType(Ui).Assembly.CodeBase).LocalPath & ".config").Descendants("setting")
+            Settings(Setting.@name) = Setting.<value>.Value
+        Next
         SuffixOriginStandIn.PutInPlace()
         ShellExecuteStandIn.PutInPlace()
+        WindowStateStandIn.PutInPlace()
         Return Made
     End Function
 
@@ -36,22 +51,24 @@ Public Module Ui
         Pump.Invoke(work)
     End Sub
 
-    ''' <summary>Makes and shows Form1 as My.Application does, so Load runs.</summary>
+    ''' <summary>
+    ''' Makes and shows Form1 as My.Application does, so Load runs, and waits for its fade-in: the
+    ''' fading forms share one thread slot, so only one fades at a time.
+    ''' </summary>
     Public Function Start(Optional lang As String = "En") As Form1
         Settings("Lang") = lang
-        Return Run(Function()
-                       Dim Form As New Form1()
-                       Form.Show()
-                       Return Form
-                   End Function)
+        Dim Form As Form1 = Run(Function()
+                                    Dim Made As New Form1()
+                                    Made.Show()
+                                    Return Made
+                                End Function)
+        WaitFor(Function() Form.Opacity = 1 AndAlso Not Member(Form, "Timer_FeedForm").Enabled, 10)
+        Return Form
     End Function
 
-    ''' <summary>Stops the form's timers and hides it; its worker threads may still post to it.</summary>
+    ''' <summary>Stops the form's refresh; it stays open, as its worker threads may still post to it.</summary>
     Public Sub Quiet(form As Form1)
-        Run(Sub()
-                Member(form, "Time_IPInfoRefresh").Stop()
-                form.Hide()
-            End Sub)
+        Run(Sub() Member(form, "Time_IPInfoRefresh").Stop())
     End Sub
 
     ''' <summary>
