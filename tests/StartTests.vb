@@ -66,6 +66,24 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ASecondStartSaysTheProgramIsRunningAndExits()
+        Dim Program As New ProcessStartInfo("Your IP", """Your IP.exe""") With {.UseShellExecute = False, .WorkingDirectory = IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location)}
+        Dim First As Process = Process.Start(Program)
+        Try
+            Threading.Thread.Sleep(4000)
+            Dim Second As Process = Process.Start(Program)
+            Threading.Thread.Sleep(4000)
+            Assert.False(Second.HasExited)
+            ' The message box has the focus; its OK ends the second start.
+            Process.Start("xdotool", "key Return").WaitForExit()
+            Assert.True(Second.WaitForExit(10000))
+            Assert.False(First.HasExited)
+        Finally
+            First.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CloseStopsTheRefreshHidesTheTrayAndFadesOutToClosed()
         Dim Form As Form1 = Ui.Start()
         Run(Sub() Member(Form, "BtnClose").PerformClick())
