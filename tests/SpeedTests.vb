@@ -28,7 +28,7 @@ Public Class SpeedTests
 
     <Fact>
     Public Sub ASpeedTestPingsDownloadsAndShowsTheSpeed()
-        YourIpWebTarget.Target.F100MBS1 = Server & "300MB.bin"
+        YourIpWebTarget.Target.F100MBS1 = Server & "100MB.bin"
         Run(Sub() Button.PerformClick())
         Assert.Matches("^\d+ ms$", Text("lbl_PingTest"))
         Assert.True(WaitFor(Function() Button.Text = "Start Speed Test", 120))
@@ -49,7 +49,7 @@ Public Class SpeedTests
 
     <Fact>
     Public Sub CancelStopsARunningDownload()
-        YourIpWebTarget.Target.F100MBS1 = Server & "1000MB.bin"
+        YourIpWebTarget.Target.F100MBS1 = Server & "100MB.bin"
         Run(Sub() Button.PerformClick())
         Assert.Equal("Cancel Test", Button.Text)
         Assert.True(WaitFor(Function() Text("lbl_DownloadTest").EndsWith("/s"), 30))

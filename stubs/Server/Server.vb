@@ -11,13 +11,6 @@
 '   <n>MB.bin, <n>MB.zip  n * 1048576 bytes of generated data
 '   anything else         404
 ' "The address" is the last path segment when it parses as an IP address, else the client's.
-Imports System.Globalization
-Imports System.IO
-Imports System.Net
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
-
 Module Server
     ' Columns: address, country, country_code, region, city, latitude, longitude, postal, isp,
     ' organization, vpn. Keyed by the address in its normal text form.
