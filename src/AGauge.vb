@@ -49,7 +49,6 @@ Public Class AGauge
 
     Private Const StartAngle As Single = 135
     Private Const SweepAngle As Single = 270
-    Private Const MaxLabels As Integer = 12
 
     Dim _MaxValue As Single = 1
     Dim _StepValue As Single = 1
@@ -113,7 +112,7 @@ Public Class AGauge
         End Set
     End Property
 
-    ''' <summary>Colour with the same name as the enum member; unknown values give Gray.</summary>
+    ''' <summary>The colour named like the NeedleColor member.</summary>
     Private Function NeedleDrawColor() As Color
         Select Case _NeedleColor
             Case AGaugeNeedleColor.Red : Return Color.Red
@@ -134,43 +133,31 @@ Public Class AGauge
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
-        Try
-            Dim g As Graphics = e.Graphics
-            g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-            Dim r As Single = Math.Min(ClientSize.Width, ClientSize.Height) / 2.0F - 4
-            If r < 10 Then Return
-            Dim c As New PointF(ClientSize.Width / 2.0F, ClientSize.Height / 2.0F)
-            Dim maxV As Single = If(_MaxValue > 0 AndAlso Not Single.IsInfinity(_MaxValue), _MaxValue, 1)
-            Using p As New Pen(ForeColor, 2), b As New SolidBrush(ForeColor)
-                g.DrawArc(p, c.X - r, c.Y - r, 2 * r, 2 * r, StartAngle, SweepAngle)
-                ' Ticks are drawn only when the step gives a sensible number of labels.
-                If _StepValue > 0 AndAlso maxV / _StepValue <= MaxLabels Then
-                    Using fmt As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
-                        Dim count As Integer = CInt(Math.Floor(maxV / _StepValue + 0.0001))
-                        For i As Integer = 0 To count
-                            Dim v As Single = i * _StepValue
-                            Dim a As Single = StartAngle + SweepAngle * Math.Min(v / maxV, 1)
-                            g.DrawLine(p, PolarPoint(c, r, a), PolarPoint(c, r * 0.85F, a))
-                            g.DrawString(v.ToString("0.##"), Font, b, PolarPoint(c, r * 0.68F, a), fmt)
-                        Next
-                    End Using
-                End If
+        Dim g As Graphics = e.Graphics
+        g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        Dim r As Single = Math.Min(ClientSize.Width, ClientSize.Height) / 2.0F - 4
+        Dim c As New PointF(ClientSize.Width / 2.0F, ClientSize.Height / 2.0F)
+        Using p As New Pen(ForeColor, 2), b As New SolidBrush(ForeColor)
+            g.DrawArc(p, c.X - r, c.Y - r, 2 * r, 2 * r, StartAngle, SweepAngle)
+            Using fmt As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                For v As Single = 0 To _MaxValue + 0.0001F Step _StepValue
+                    Dim a As Single = StartAngle + SweepAngle * v / _MaxValue
+                    g.DrawLine(p, PolarPoint(c, r, a), PolarPoint(c, r * 0.85F, a))
+                    g.DrawString(v.ToString("0.##"), Font, b, PolarPoint(c, r * 0.68F, a), fmt)
+                Next
             End Using
-            Dim val As Single = If(Single.IsNaN(_Value), 0, Math.Max(0, Math.Min(_Value, maxV)))
-            Dim na As Single = StartAngle + SweepAngle * val / maxV
-            Dim tip As PointF = PolarPoint(c, r * 0.8F, na)
-            Using np As New Pen(NeedleDrawColor(), 2), nb As New SolidBrush(NeedleDrawColor())
-                If _NeedleType = NeedleType.Simple Then
-                    g.DrawLine(np, c, tip)
-                Else
-                    Dim w As Single = Math.Max(3, r * 0.05F)
-                    g.FillPolygon(nb, {tip, PolarPoint(c, w, na + 90), PolarPoint(c, r * 0.15F, na + 180), PolarPoint(c, w, na - 90)})
-                End If
-                Dim hub As Single = Math.Max(4, r * 0.07F)
-                g.FillEllipse(nb, c.X - hub, c.Y - hub, 2 * hub, 2 * hub)
-            End Using
-        Catch ex As Exception
-            ' Painting must never throw; a failed frame is simply skipped.
-        End Try
+        End Using
+        Dim na As Single = StartAngle + SweepAngle * Math.Max(0, Math.Min(_Value, _MaxValue)) / _MaxValue
+        Dim tip As PointF = PolarPoint(c, r * 0.8F, na)
+        Using np As New Pen(NeedleDrawColor(), 2), nb As New SolidBrush(NeedleDrawColor())
+            If _NeedleType = NeedleType.Simple Then
+                g.DrawLine(np, c, tip)
+            Else
+                Dim w As Single = Math.Max(3, r * 0.05F)
+                g.FillPolygon(nb, {tip, PolarPoint(c, w, na + 90), PolarPoint(c, r * 0.15F, na + 180), PolarPoint(c, w, na - 90)})
+            End If
+            Dim hub As Single = Math.Max(4, r * 0.07F)
+            g.FillEllipse(nb, c.X - hub, c.Y - hub, 2 * hub, 2 * hub)
+        End Using
     End Sub
 End Class

@@ -14,7 +14,6 @@ Public Class InstallFont
     Public Shared Function CopyFontTo(ByVal path As String) As List(Of String)
         Dim NewFontPath As New List(Of String)
         Dim FontFolder As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(InstallFont).Assembly.Location), "Fonts")
-        If Not IO.Directory.Exists(FontFolder) Then Return NewFontPath
         IO.Directory.CreateDirectory(path)
         For Each FontFile As String In IO.Directory.GetFiles(FontFolder, "*.ttf")
             Dim Target As String = IO.Path.Combine(path, IO.Path.GetFileName(FontFile))

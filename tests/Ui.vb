@@ -25,11 +25,6 @@ Public Module Ui
         UiThread.IsBackground = True
         UiThread.Start()
         Ready.WaitOne()
-        ' The message loop ends before the runner exits, rather than being aborted with it.
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-                                                            Made.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
-                                                            UiThread.Join(5000)
-                                                        End Sub
         ' The program reads its endpoints from its config, which stubs/host points at the stand-in
         ' server; the runner's process reads the runner's config, so the values are copied in.
         For Each Setting In XDocument.Load(New Uri(GetType(Ui).Assembly.CodeBase).LocalPath & ".config").Descendants("setting")
