@@ -25,16 +25,22 @@ Public Module Ui
         UiThread.IsBackground = True
         UiThread.Start()
         Ready.WaitOne()
-        ' The program reads its endpoints from its config, which stubs/host points at the stand-in
-        ' server; the runner's process reads the runner's config, so the values are copied in.
-        For Each Setting In XDocument.Load(New Uri(GetType(Ui).Assembly.CodeBase).LocalPath & ".config").Descendants("setting")
-            Settings(Setting.@name) = Setting.<value>.Value
-        Next
+        UseHostEndpoints()
         SuffixOriginStandIn.PutInPlace()
         ShellExecuteStandIn.PutInPlace()
         WindowStateStandIn.PutInPlace()
         Return Made
     End Function
+
+    ''' <summary>
+    ''' The program reads its endpoints from its config, which stubs/host points at the stand-in
+    ''' server; the runner's process reads the runner's config, so the values are copied in.
+    ''' </summary>
+    Public Sub UseHostEndpoints()
+        For Each Setting In XDocument.Load(New Uri(GetType(Ui).Assembly.CodeBase).LocalPath & ".config").Descendants("setting")
+            Settings(Setting.@name) = Setting.<value>.Value
+        Next
+    End Sub
 
     Public Function Run(Of T)(work As Func(Of T)) As T
         Return CType(Pump.Invoke(work), T)
