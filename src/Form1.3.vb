@@ -285,6 +285,7 @@ Partial Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If CheckRunState() Then
             Application.Exit()
+            Exit Sub
         End If
 
         ' CopyFontTo runs right away on the UI thread. Only InstallProgress is queued to run after

@@ -377,9 +377,10 @@ Partial Public Class Form1
                             IsWirelessNetwork = CInt(ni(I).NetworkInterfaceType) = (NetworkInterfaceType.Wireless80211 And CInt(ni(I).OperationalStatus = OperationalStatus.Up))
                         End If
                         ip = ni(I).GetIPProperties()
+                        ' An adapter with no unicast address has none to read, so it is passed over.
+                        If ip.UnicastAddresses.Count = 0 Then Continue For
                         ' Takes the last unicast address when an adapter has several, or index 0
-                        ' otherwise. With 3 addresses, index 2 is read. An adapter with no unicast
-                        ' address makes index 0 throw, and the Catch then rescans from the start.
+                        ' otherwise. With 3 addresses, index 2 is read.
                         ia = If(ip.UnicastAddresses.Count > 1, ip.UnicastAddresses.Count - 1, 0)
                         If Not FlagMax Then
                             If ni(I).NetworkInterfaceType = NetworkInterfaceType.Ppp OrElse ni(I).GetIPProperties().UnicastAddresses(ia).SuffixOrigin = SuffixOrigin.Manual Then
@@ -414,7 +415,8 @@ Partial Public Class Form1
                 Me.BeginInvoke(New YourIpDelegate.InvokeGetIP(AddressOf InvokeSetGetIP), ListIP)
             End If
         Catch ex As Exception
-            ObteLinGetIP()
+            ' A scan that fails is not repeated here, where the same failure would recur without
+            ' end: the next Time_IPInfoRefresh tick scans again.
         End Try
     End Sub
 
@@ -436,7 +438,7 @@ Partial Public Class Form1
             Else
                 lbl_PrivateIP.Text = ip(0)
             End If
-            Noti_YourIP.Text = lbl_Title.Text & vbCrLf & "PrivateIP: " & lbl_PrivateIP.Text
+            Noti_YourIP.Text = Strings.Left(lbl_Title.Text & vbCrLf & "PrivateIP: " & lbl_PrivateIP.Text, 63)
 
             ' A ping starts when the public address is not yet set or the last ping did not
             ' succeed. The background thread does not keep the process alive.
@@ -472,7 +474,7 @@ Partial Public Class Form1
                 End If
 
                 If ip(0) = "disconnected" Then
-                    Noti_YourIP.Text = lbl_Title.Text & vbCrLf & "No Network Available"
+                    Noti_YourIP.Text = Strings.Left(lbl_Title.Text & vbCrLf & "No Network Available", 63)
                 Else
                     Dim dd As String = ""
                     Dim ListNotify As New List(Of String)
@@ -489,16 +491,17 @@ Partial Public Class Form1
                         End If
                     End If
 
-                    ' The tray text has a length limit. Past 64 characters it falls back to the
+                    ' The tray text takes at most 63 characters. Past that it falls back to the
                     ' text without the first title part, and if that is still too long, to the
-                    ' text without the private address.
+                    ' text without the private address, cut to fit. A title with no "|" leaves no
+                    ' fallback, so its text is cut to fit.
                     If dd.Length < 64 Then
                         Noti_YourIP.Text = dd
-                    ElseIf dd.Length = 64 Then
-                        Noti_YourIP.Text = dd
+                    ElseIf ListNotify.Count = 0 Then
+                        Noti_YourIP.Text = dd.Substring(0, 63)
                     Else
                         dd = ListNotify(0)
-                        Noti_YourIP.Text = If(dd.Length > 64, ListNotify(1), dd)
+                        Noti_YourIP.Text = Strings.Left(If(dd.Length > 63, ListNotify(1), dd), 63)
                     End If
                 End If
 
@@ -582,7 +585,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Pings with a 3000 ms timeout. An exception counts as a failure and also lowers PingSleep.
+    ''' Pings with a 3000 ms timeout. No reply counts as a failure; an exception also lowers PingSleep.
     ''' </summary>
     Private Sub NetPing()
         Try
@@ -590,6 +593,8 @@ Partial Public Class Form1
                 IsPinged = True
                 LastTrueIP = lbl_PrivateIP.Text
 
+            Else
+                IsPinged = False
             End If
         Catch ex As Exception
             IsPinged = False
@@ -652,6 +657,7 @@ Partial Public Class Form1
         Dim y As Single = 22
 
         grp.DrawArc(red, x, y, 2 * radius, (2 * height), start, sweep)
+        red.Dispose()
 
     End Sub
 
@@ -671,6 +677,7 @@ Partial Public Class Form1
         Dim y As Single = 17 + 1
 
         grp.DrawArc(red, x, y, 2 * radius, (2 * height), start, sweep)
+        red.Dispose()
     End Sub
 
 #End Region

@@ -327,10 +327,10 @@ Partial Public Class Form1
                 ' to the unknown-network image.
                 Keyword = Flag_Name.Remove(Flag_Name.Length - Path.GetExtension(Flag_Name).Length, 3)
                 If Keyword.Length > 2 Then Keyword = Keyword.Substring(0, 2) & ".png" Else Keyword = Keyword & ".png"
-                ' ImageList returns Nothing for an unknown key, so only a matching flag replaces
-                ' the image.
+                ' ImageList returns a new copy of a matching flag, or Nothing for an unknown key,
+                ' which shows the unknown-network image in place of the disposed one.
                 CheckImage = ImList_SetFlag.Images(Keyword)
-                If CheckImage IsNot Nothing Then pb_Flag.Image = ImList_SetFlag.Images(Keyword)
+                pb_Flag.Image = If(CheckImage, My.Resources.UnknownNetwork)
                 FlagSet = True
             Catch ex As Exception 'File Error Download or set
                 FlagSet = False
@@ -494,7 +494,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Bw_DownloadTestSpeed_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bw_DownloadTestSpeed.DoWork
-        FileAddress = SelectDownloadServerByPing()
+        ' The ping label belongs to the UI thread, so the file is chosen there.
+        FileAddress = Invoke(New Func(Of String)(AddressOf SelectDownloadServerByPing))
 
         Dim FileInfo As String = HTTPFileInfo(FileAddress)
         Dim SaveLocation As String = System.IO.Path.Combine(YourIpWebTarget.Target.TmpFile, FileInfo)
@@ -669,7 +670,7 @@ Partial Public Class Form1
         Try
             If My.Computer.Network.IsAvailable Then
                 If Not lbl_IP.Text = "" And Not lbl_IP.Text = "?" Then
-                    Dim ping As New Net.NetworkInformation.Ping
+                    Using ping As New Net.NetworkInformation.Ping
                     Dim pingReply As Net.NetworkInformation.PingReply = ping.Send(lbl_IP.Text)
                     If pingReply.Status = Net.NetworkInformation.IPStatus.Success Then
                         PingResult = pingReply.RoundtripTime.ToString & " ms"
@@ -729,9 +730,12 @@ Partial Public Class Form1
                         End If
                     End If
                     Return PingResult
+                    End Using
                 End If
             End If
         Catch ex As Net.Sockets.SocketException
+            Return ""
+        Catch ex As Net.NetworkInformation.PingException
             Return ""
         End Try
         Return PingResult

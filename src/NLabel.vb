@@ -35,7 +35,7 @@ Public Class NLabel
                 For lx As Integer = 0 To 3
                     ' Every corner must be above 3, because OnPaint subtracts 3 from each; one
                     ' value of 3 or less rejects the whole list.
-                    If Not CInt(value.Split(",")(lx)) > 3 Then
+                    If Not Val(value.Split(",")(lx)) > 3 Then
                         vl = True
                         Exit For
                     End If

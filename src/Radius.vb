@@ -11,7 +11,10 @@ Public Class Radius
     ''' </summary>
     Public Shared Sub Form_Radius(ByVal radius As Integer)
         Form1.FormBorderStyle = FormBorderStyle.None
-        Form1.Region = Region.FromHrgn(CreateRoundRectRgn(0, 0, Form1.Width, Form1.Height, radius, radius))
+        ' Region.FromHrgn copies the region, so the handle is deleted after.
+        Dim hRgn As IntPtr = CreateRoundRectRgn(0, 0, Form1.Width, Form1.Height, radius, radius)
+        Form1.Region = Region.FromHrgn(hRgn)
+        NativeMethods.DeleteObject(hRgn)
     End Sub
 
     Public Shared Sub UpdateWindow()
@@ -43,6 +46,7 @@ Public Class Radius
                         Dim glowPen As New Pen(brush, 4)
                         g.SmoothingMode = SmoothingMode.AntiAlias
                         DrawRoundedRectangle(g, r, cornerRadius, glowPen)
+                        glowPen.Dispose()
                     End Using
 
                     Using linePen As New Pen(Color.SteelBlue, PenWidth / 2)

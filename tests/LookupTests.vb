@@ -46,6 +46,43 @@ Public Class LookupTests
     End Sub
 
     <Fact>
+    Public Sub AnAdapterWithNoAddressIsPassedOver()
+        Process.Start("ip", "link add YourIPNone type veth peer name YourIPNone2").WaitForExit()
+        Try
+            Run(Sub() Member(Form, "lbl_PrivateIP").Text = "?")
+            Assert.True(WaitFor(Function() Text("lbl_PrivateIP") = "10.77.0.2", 10))
+        Finally
+            Process.Start("ip", "link del YourIPNone").WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheTrayTextKeepsToItsLimit()
+        Quiet(Form)
+        Dim TrayText = Function(title As String, publicIP As String, flagMax As Boolean) Run(Function()
+                                                                                               Member(Form, "lbl_Title").Text = title
+                                                                                               Member(Form, "lbl_PublicIP").Text = publicIP
+                                                                                               Member(Form, "FlagMax", flagMax)
+                                                                                               Member(Form, "WaiteForNextIP", 0S)
+                                                                                               Member(Form, "InvokeSetGetIP", New List(Of String) From {"10.77.0.2"})
+                                                                                               Return Member(Form, "Noti_YourIP").Text
+                                                                                           End Function)
+        Dim LongTitle As String = "Your IP on a network whose name is longer than the tray"
+        Assert.Equal((LongTitle & vbCrLf & "PrivateIP: 10.77.0.2").Substring(0, 63), TrayText(LongTitle, "10.77.0.2", True))
+        Assert.Equal((LongTitle & vbCrLf & "Private: 10.77.0.2").Substring(0, 63), TrayText(LongTitle, "10.77.0.2", False))
+        Dim IPv6 As String = "2001:0db8:85a3:0000:0000:8a2e:0370:7334"
+        Assert.Equal(("Your IP" & vbCrLf & "Germany" & vbCrLf & "Public: " & IPv6).Substring(0, 63), TrayText("Your IP | Germany", IPv6, False))
+    End Sub
+
+    <Fact>
+    Public Sub AFlagWithNoImageShowsTheUnknownNetworkImage()
+        Quiet(Form)
+        Member(Form, "InsertIPInfo", New List(Of String) From {"10.77.0.2", "No VPN Detected", "Berlin", "Berlin", "Germany", "52.52,13.405", "10115", "ISP", "Organization", Server & "flags/zz.png"})
+        Dim Unknown As Image = Member(GetType(Form1).Assembly.GetType("YourIP.My.Resources.Resources"), "UnknownNetwork")
+        Assert.Equal(Unknown.Size, Run(Function() Member(Form, "pb_Flag").Image.Size))
+    End Sub
+
+    <Fact>
     Public Sub AnAddressTheServiceDoesNotKnowSwitchesToThePageService()
         Quiet(Form)
         Member(Form, "URLIPInfoPath", Server & "203.0.113.9")

@@ -9,6 +9,8 @@ Public Class SpeedTests
     Private Const Server As String = "http://10.77.0.1:8080/"
 
     Public Sub New()
+        ' As under a debugger on Windows: the worker must leave the controls to the UI thread.
+        Control.CheckForIllegalCrossThreadCalls = True
         Quiet(Form)
         Run(Sub()
                 Member(Form, "lbl_IP").Text = "10.77.0.1"
@@ -18,6 +20,7 @@ Public Class SpeedTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Control.CheckForIllegalCrossThreadCalls = False
         YourIpWebTarget.Target.F100MBS1 = Settings("F100MBS1")
         Quiet(Form)
     End Sub
@@ -31,6 +34,7 @@ Public Class SpeedTests
         YourIpWebTarget.Target.F100MBS1 = Server & "100MB.bin"
         Run(Sub() Button.PerformClick())
         Assert.Matches("^\d+ ms$", Text("lbl_PingTest"))
+        Assert.True(WaitFor(Function() Member(Form, "lbl_PingTest").ForeColor = Color.FromArgb(149, 219, 133), 10))
         Assert.True(WaitFor(Function() Button.Text = "Start Speed Test", 120))
         Assert.Matches("^[\d.]+ (bytes|KB|MB)/s$", Text("lbl_DownloadTest"))
         Assert.NotEqual(0, Member(Form, "ct_SpeedTest").Series("Series1").Points.Count)
