@@ -359,7 +359,7 @@ Partial Public Class Form1
     ''' up, report a speed and whose description does not start with VMware or VirtualBox. FlagMax
     ''' marks such an adapter that is PPP or has a manually set address.
     ''' </summary>
-    Private Sub ObteLinGetIP()
+    Private Sub GetPrivateIP()
         Dim ListIP As New List(Of String)
         Dim ni() As NetworkInterface = NetworkInterface.GetAllNetworkInterfaces()
         Dim ip As IPInterfaceProperties
@@ -422,7 +422,7 @@ Partial Public Class Form1
 
     Private Sub InvokeSetGetIP(ip As List(Of String))
         If ip.Count <= 0 Then
-            ObteLinGetIP()
+            GetPrivateIP()
             Exit Sub
         End If
         ' The PPP or manual-address path waits for WaiteForNextIP to run out. The other branch
@@ -476,16 +476,16 @@ Partial Public Class Form1
                 If ip(0) = "disconnected" Then
                     Noti_YourIP.Text = Strings.Left(lbl_Title.Text & vbCrLf & "No Network Available", 63)
                 Else
-                    Dim dd As String = ""
+                    Dim NotifyText As String = ""
                     Dim ListNotify As New List(Of String)
                     ' The title is split on "|". "A | B" gives the lines "A", "B", "Private: x"
                     ' and "Public: y". The fallback list is filled only when there are exactly two
                     ' parts.
                     If lbl_Title.Text.Split("|"c).Length <= 1 Then
-                        dd = lbl_Title.Text & vbCrLf & "Private: " & lbl_PrivateIP.Text
+                        NotifyText = lbl_Title.Text & vbCrLf & "Private: " & lbl_PrivateIP.Text
                     Else
                         If lbl_Title.Text.Split("|"c).Length = 2 Then
-                            dd = lbl_Title.Text.Split("|"c)(0).Trim & vbCrLf & lbl_Title.Text.Split("|"c)(1).Trim & vbCrLf & "Private: " & lbl_PrivateIP.Text & vbCrLf & "Public: " & lbl_PublicIP.Text
+                            NotifyText = lbl_Title.Text.Split("|"c)(0).Trim & vbCrLf & lbl_Title.Text.Split("|"c)(1).Trim & vbCrLf & "Private: " & lbl_PrivateIP.Text & vbCrLf & "Public: " & lbl_PublicIP.Text
                             ListNotify.Add(lbl_Title.Text.Split("|"c)(1).Trim & vbCrLf & "Private: " & lbl_PrivateIP.Text & vbCrLf & "Public: " & lbl_PublicIP.Text)
                             ListNotify.Add(lbl_Title.Text.Split("|"c)(0).Trim & vbCrLf & lbl_Title.Text.Split("|"c)(1).Trim & vbCrLf & "Public: " & lbl_PublicIP.Text)
                         End If
@@ -495,13 +495,13 @@ Partial Public Class Form1
                     ' text without the first title part, and if that is still too long, to the
                     ' text without the private address, cut to fit. A title with no "|" leaves no
                     ' fallback, so its text is cut to fit.
-                    If dd.Length < 64 Then
-                        Noti_YourIP.Text = dd
+                    If NotifyText.Length < 64 Then
+                        Noti_YourIP.Text = NotifyText
                     ElseIf ListNotify.Count = 0 Then
-                        Noti_YourIP.Text = dd.Substring(0, 63)
+                        Noti_YourIP.Text = NotifyText.Substring(0, 63)
                     Else
-                        dd = ListNotify(0)
-                        Noti_YourIP.Text = Strings.Left(If(dd.Length > 63, ListNotify(1), dd), 63)
+                        NotifyText = ListNotify(0)
+                        Noti_YourIP.Text = Strings.Left(If(NotifyText.Length > 63, ListNotify(1), NotifyText), 63)
                     End If
                 End If
 

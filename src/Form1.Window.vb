@@ -417,7 +417,7 @@ Partial Public Class Form1
 
 
         ' A new lookup thread starts on every tick, whether or not the previous one has finished.
-        YourIpThread.ThreadIPTimeCheck = New Thread(AddressOf ObteLinGetIP)
+        YourIpThread.ThreadIPTimeCheck = New Thread(AddressOf GetPrivateIP)
         YourIpThread.ThreadIPTimeCheck.Priority = ThreadPriority.Highest
         YourIpThread.ThreadIPTimeCheck.IsBackground = True
 

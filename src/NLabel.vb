@@ -26,7 +26,7 @@ Public Class NLabel
             Return _RadiusAll
         End Get
         Set(value As String)
-            Dim vl As Boolean = False
+            Dim Rejected As Boolean = False
             ' Only exactly four comma-separated values are accepted; anything else falls back to
             ' the default "3,3,3,3".
             If value.Split(",").Length < 4 Or value.Split(",").Length > 4 Then
@@ -36,11 +36,11 @@ Public Class NLabel
                     ' Every corner must be above 3, because OnPaint subtracts 3 from each; one
                     ' value of 3 or less rejects the whole list.
                     If Not Val(value.Split(",")(lx)) > 3 Then
-                        vl = True
+                        Rejected = True
                         Exit For
                     End If
                 Next
-                If vl = False Then
+                If Rejected = False Then
                     ' A radius of 4 is not above 4, so OnPaint switches to the per-corner branch.
                     _Radius = 4
                     _RadiusAll = value
