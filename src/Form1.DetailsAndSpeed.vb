@@ -813,7 +813,6 @@ Partial Public Class Form1
                         Return ValueReturn
                     End If
                 Case 0 To kb - 1
-                    BytesCaller = BytesCaller
                     ValueReturn = BytesCaller.ToString("D") & " " & "bytes"
                     Return ValueReturn
                 Case Else

@@ -374,7 +374,7 @@ Partial Public Class Form1
                 For I = 0 To ni.Length - 1
                     If ni(I).NetworkInterfaceType = NetworkInterfaceType.Ethernet Or ni(I).NetworkInterfaceType = NetworkInterfaceType.Wireless80211 Or ni(I).NetworkInterfaceType = NetworkInterfaceType.Ppp Then
                         If Not IsWirelessNetwork Then
-                            IsWirelessNetwork = CInt(ni(I).NetworkInterfaceType) = (NetworkInterfaceType.Wireless80211 And CInt(ni(I).OperationalStatus = OperationalStatus.Up))
+                            IsWirelessNetwork = ni(I).NetworkInterfaceType = NetworkInterfaceType.Wireless80211 And ni(I).OperationalStatus = OperationalStatus.Up
                         End If
                         ip = ni(I).GetIPProperties()
                         ' An adapter with no unicast address has none to read, so it is passed over.
@@ -527,9 +527,7 @@ Partial Public Class Form1
                             ElseIf Not ip(0) = "disconnected" Then
                                 lbl_PrivateIP.Text = ip(0)
                             End If
-                            If lbl_IP.Text <> "?" Or lbl_IP.Text = "?" Then
-                                Me.BeginInvoke(New YourIpDelegate.InvokeClear(AddressOf AllItemClear))
-                            End If
+                            Me.BeginInvoke(New YourIpDelegate.InvokeClear(AddressOf AllItemClear))
                         End If
                     Else
                         ' LastTrueIP is the private address seen at the last successful ping. A
@@ -571,10 +569,8 @@ Partial Public Class Form1
                         AllItemVisible(True)
                         pb_Flag.Image = My.Resources.UnknownNetwork
                     End If
-                    If lbl_IP.Text <> "?" Or lbl_IP.Text = "?" Then
-                        Me.BeginInvoke(New YourIpDelegate.InvokeClear(AddressOf AllItemClear))
-                        lbl_PrivateIP.Text = "?"
-                    End If
+                    Me.BeginInvoke(New YourIpDelegate.InvokeClear(AddressOf AllItemClear))
+                    lbl_PrivateIP.Text = "?"
                     LoadStatus = False
                 End If
             End If
@@ -650,13 +646,11 @@ Partial Public Class Form1
         Dim start As Single = 0.0F
         Dim sweep As Single = 360.0F ' 360 degrees is full ellipse
         Dim radius As Single = 30.5F ' half the diamter of the ellipse
-        ' The height works out equal to the radius, so this draws a circle 61 pixels across with
-        ' its left edge at x 15 and top at y 22.
-        Dim height As Single = CSng(Math.Sqrt(3 * (radius * radius) / 3))
+        ' A circle 61 pixels across with its left edge at x 15 and top at y 22.
         Dim x As Single = 14 + 1
         Dim y As Single = 22
 
-        grp.DrawArc(red, x, y, 2 * radius, (2 * height), start, sweep)
+        grp.DrawArc(red, x, y, 2 * radius, 2 * radius, start, sweep)
         red.Dispose()
 
     End Sub
@@ -670,13 +664,12 @@ Partial Public Class Form1
         Dim start As Single = 0.0F
         Dim sweep As Single = 360.0F ' 360 degrees is full ellipse
         Dim radius As Single = 34.5F ' half the diamter of the ellipse
-        ' The height equals the radius, giving a 69 pixel circle from 11 to 80 across. It sits 4
-        ' pixels outside the inner ring, which spans 15 to 76, on each side.
-        Dim height As Single = CSng(Math.Sqrt(3 * (radius * radius) / 3))
+        ' A 69 pixel circle from 11 to 80 across. It sits 4 pixels outside the inner ring, which
+        ' spans 15 to 76, on each side.
         Dim x As Single = 10 + 1
         Dim y As Single = 17 + 1
 
-        grp.DrawArc(red, x, y, 2 * radius, (2 * height), start, sweep)
+        grp.DrawArc(red, x, y, 2 * radius, 2 * radius, start, sweep)
         red.Dispose()
     End Sub
 
@@ -689,7 +682,6 @@ Partial Public Class Form1
     ''' </summary>
     Private Function DownloadInformation(ByVal GetAPIA As String, bIP As Boolean) As String
         Dim Str As String = String.Empty
-        Dim Href As String
         Dim IpD As String
 
         Dim webClient As New WebClient()

@@ -242,9 +242,8 @@ Partial Public Class Form1
 
             FeedUp -= 0.06
 
-            ' 0 And anything is 0, so this only tests Opacity > 0. Each step lowers FeedUp by
-            ' 0.06, so a fade from full opacity takes about 17 ticks.
-            If Me.Opacity > CInt(0 And (CInt(-(Me.Opacity < 1)))) Then
+            ' Each step lowers FeedUp by 0.06, so a fade from full opacity takes about 17 ticks.
+            If Me.Opacity > 0 Then
                 Me.BeginInvoke(New YourIpDelegate.InvokeFeedUp(AddressOf FeedFormInvoke), New Object() {False})
             ElseIf Me.Opacity = 0 Then
 

@@ -31,7 +31,6 @@ Public Class NButton
         ' The parent's background is painted first, so the corners outside the rounded path show
         ' the parent rather than a square.
         ButtonRenderer.DrawParentBackground(pevent.Graphics, ClientRectangle, Me)
-        Dim x = New RectangleF(0, 0, Width, Height)
         Using Path As GraphicsPath = GetRoundPath(ClientRectangle, bRadius)
             If BackColor <> Color.Transparent Then
                 Using b As New SolidBrush(BackColor)
